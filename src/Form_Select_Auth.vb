@@ -1,0 +1,53 @@
+Imports System.Data.OleDb
+Imports LicenseService
+
+Public Class Form_Select_Auth
+    Dim su As DataTable
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        TextBox_Code.Text = ""
+        ' Split with vbCrLf breaks only at the carriage return, so every line after the first
+        ' keeps a leading line feed; Trim removes it before the length check.
+        For Each line As String In TextBox_AuthCode.Text.Split(vbCrLf)
+            line = line.Trim()
+            ' Lines not exactly 15 characters are skipped silently; a repeated code is queried and
+            ' listed again.
+            If line.Length = 15 Then
+                Using da As New OleDbDataAdapter("select hwcode from auth where hwcode=? and scriptname=?", _
+                                                 AppRuntime.Database)
+                    ' OLE DB parameters bind by position, so they must be added in the order of
+                    ' the placeholders.
+                    da.SelectCommand.Parameters.AddWithValue("hwcode", line)
+                    da.SelectCommand.Parameters.AddWithValue("scriptname", Convert.ToString(ComboBox_ScriptName.SelectedValue))
+                    Using ds As New DataSet
+                        da.Fill(ds)
+                        Using dr As DataTable = ds.Tables(0)
+                            If dr.Rows.Count > 0 Then
+                                TextBox_Code.Text &= line & vbCrLf
+                            End If
+                        End Using
+                    End Using
+                End Using
+            End If
+        Next
+    End Sub
+    Private Sub Form_Select_Auth_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Try
+            Using da As New OleDbDataAdapter("select distinct scriptname from auth", AppRuntime.Database)
+                Using ds As New DataSet
+                    da.Fill(ds)
+                    su = ds.Tables(0)
+                End Using
+            End Using
+            ComboBox_ScriptName.DataSource = su
+            ComboBox_ScriptName.DisplayMember = "scriptname"
+            ComboBox_ScriptName.ValueMember = "scriptname"
+        Catch ex As Exception
+            MessageBox.Show(Err.Description, "错误", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub Button_OK_Click(sender As Object, e As EventArgs) Handles Button_OK.Click
+        ' This closes a dialog shown with ShowDialog.
+        DialogResult = Windows.Forms.DialogResult.OK
+    End Sub
+End Class

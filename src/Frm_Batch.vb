@@ -1,0 +1,61 @@
+Imports LicenseService
+
+Public Class Frm_Batch
+    Dim dt As DataTable
+    Private Sub Frm_Batch_Load(sender As Object, e As EventArgs) Handles Me.Load
+        Dim da As OleDb.OleDbDataAdapter
+        Dim ds As DataSet
+        Try
+            da = New OleDb.OleDbDataAdapter("SELECT * FROM [Table_ScriptName]", AppRuntime.Database)
+            ds = New DataSet
+            da.Fill(ds)
+            dt = ds.Tables(0)
+            da.Dispose()
+            ds.Dispose()
+            ComboBox_ScriptName.DataSource = dt
+            ComboBox_ScriptName.DisplayMember = "ScriptName"
+            ComboBox_ScriptName.ValueMember = "ScriptID"
+        Catch ex As Exception
+            MessageBox.Show(Err.Description, "窗体加载错误", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub Button_Auth_Click(sender As Object, e As EventArgs) Handles Button_Auth.Click
+        Dim da As OleDb.OleDbDataAdapter
+        Dim ds As DataSet
+        Dim dt As DataTable
+        Dim outtime As String
+        Dim deviceid As String()
+        Dim id As String
+        If ComboBox_ScriptName.Text = "" Then
+            MsgBox("请选择脚本！")
+            Exit Sub
+        End If
+        ' The picker's custom format makes this a yyyy-MM-dd string without time.
+        outtime = DateTimePicker_OutTime.Text
+        ' Split uses only the first character of vbCrLf, so later lines keep a leading line feed;
+        ' Trim removes it.
+        deviceid = TextBox_DeviceID.Text.Split(vbCrLf)
+        For Each i As String In deviceid
+            id = i.Trim
+            ' Other lines, blank ones included, are skipped without notice.
+            If id.Length = 40 AndAlso id.All(AddressOf Char.IsLetterOrDigit) Then
+                ' Each script has its own table, named by its ScriptID.
+                da = New OleDb.OleDbDataAdapter(String.Format("SELECT * FROM [{0}] WHERE DeviceID=""{1}""", ComboBox_ScriptName.SelectedValue, id), AppRuntime.Database)
+                ds = New DataSet
+                da.Fill(ds)
+                dt = ds.Tables(0)
+                da.Dispose()
+                ds.Dispose()
+                ' A repeated id finds the row inserted earlier and is updated, not added twice.
+                If dt.Rows.Count > 0 Then
+                    AppRuntime.ExecuteCommand(String.Format("UPDATE [{0}] SET OutTime=""{1}"" WHERE DeviceID=""{2}""", ComboBox_ScriptName.SelectedValue, outtime, id))
+                Else
+                    AppRuntime.ExecuteCommand(String.Format("INSERT INTO [{0}] (DeviceID,OutTime) VALUES (""{1}"", ""{2}"")", ComboBox_ScriptName.SelectedValue, id, outtime))
+                End If
+            End If
+        Next
+        MsgBox("授权完成！", 64, "提示")
+    End Sub
+
+End Class

@@ -25,13 +25,13 @@ Public Class Class_HttpSever
             Dim ips = System.Net.Dns.GetHostEntry(System.Net.Dns.GetHostName()).AddressList
             For Each ip In ips
                 If Not (ip.IsIPv6LinkLocal Or ip.IsIPv6Multicast Or ip.IsIPv6SiteLocal Or ip.AddressFamily = AddressFamily.InterNetworkV6) Then
-                    listener.Prefixes.Add("http://" & ip.ToString & ":46957/")
+                    listener.Prefixes.Add("http://" & ip.ToString & ":47955/")
                     If p80 = False Then
                         listener.Prefixes.Add("http://" & ip.ToString & "/")
                     End If
                 End If
             Next
-            listener.Prefixes.Add("http://127.0.0.1:46957/")
+            listener.Prefixes.Add("http://127.0.0.1:47955/")
             If p80 = False Then
                 listener.Prefixes.Add("http://127.0.0.1/")
             End If

@@ -54,7 +54,7 @@ Public Class _Form_Main
     End Function
 
     Private Sub ToolStripStatusLabel_SeverIP_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripStatusLabel_SeverIP.Click
-        AppRuntime.AuthUrl = PostCodeStr("https://int.dpool.sina.com.cn/iplookup/iplookup.php?format=json", "")
+        AppRuntime.AuthUrl = PostCodeStr(AppRuntime.IpLookupUrl, "")
         If AppRuntime.AuthUrl = "" Then
             ToolStripStatusLabel_SeverIP.Text = "服务器ip获取失败"
             Return
@@ -70,7 +70,7 @@ Public Class _Form_Main
         Process.Start("http://www.authsite.example")
     End Sub
     Private Sub Form_Main_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Shown
-        AppRuntime.AuthUrl = PostCodeStr("https://int.dpool.sina.com.cn/iplookup/iplookup.php?format=json", "")
+        AppRuntime.AuthUrl = PostCodeStr(AppRuntime.IpLookupUrl, "")
         If AppRuntime.AuthUrl = "" Then
             ToolStripStatusLabel_SeverIP.Text = "服务器ip获取失败"
             Return

@@ -10,8 +10,8 @@ Public Class Form_Script_New
             Exit Sub
         Else
             ' Doubling single quotes keeps typed text inside the SQL literals; the GUID key holds
-            ' no quotes. The checkbox saves as "1" or "0" in script_status.
-            If LicenseService.AppRuntime.ExecuteCommand(String.Format("INSERT INTO script (script_name, script_key, script_status, free_time) VALUES ('{0}','{1}','{2}','{3}')", TextBox_ScriptName.Text.Replace("'", "''"), TextBox_ScriptKey.Text, IIf(CheckBox_FreeTrial.Checked, "1", "0"), TextBox_FreeTime.Text.Replace("'", "''"))) Then
+            ' no quotes. The checkbox saves as "1" or "0" in FreeTrial.
+            If LicenseService.AppRuntime.ExecuteCommand(String.Format("INSERT INTO Script_List (ScriptName, ScriptKey, FreeTrial, FreeTime) VALUES ('{0}','{1}','{2}','{3}')", TextBox_ScriptName.Text.Replace("'", "''"), TextBox_ScriptKey.Text, IIf(CheckBox_FreeTrial.Checked, "1", "0"), TextBox_FreeTime.Text.Replace("'", "''"))) Then
                 DialogResult = DialogResult.OK
             Else
                 MessageBox.Show("该脚本已存在于数据库中，无法意添加", "提示", MessageBoxButtons.YesNo, MessageBoxIcon.Error)

@@ -75,9 +75,9 @@ Public Class Form_Script_Update
             Return New Byte() {}
         End If
         Dim tLuaScript As String = ""
-        If File.Exists(Application.StartupPath & "NewScript.lua") Then
+        If File.Exists(Application.StartupPath & "\NewScript.lua") Then
             If (MessageBox.Show("是否要使用本地NewScript.lua中的脚本头", "使用本地脚本头", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes) Then
-                tLuaScript = File.ReadAllText(Application.StartupPath & "NewScript.lua", System.Text.Encoding.UTF8)
+                tLuaScript = File.ReadAllText(Application.StartupPath & "\NewScript.lua", System.Text.Encoding.UTF8)
             Else
                 '添加头部
                 tLuaScript = AppRuntime.LicenseText.Replace(vbCrLf, "\n")
@@ -119,18 +119,18 @@ Public Class Form_Script_Update
         End Try
     End Function
 
-    '添加脚本,返回是否成功,成功则自动更新Script_Data和Script_Version
+    '添加脚本,返回是否成功,成功则自动更新ScriptFile和Version
     Private Function AddScrip(data As Byte()) As Boolean
         Try
             ' Single quotes are doubled before the key goes into the SQL text.
-            Using adp As New OleDbDataAdapter(String.Format("SELECT * FROM Table1 where ScriptKey='{0}'", TextBox_ScriptKey.Text.Replace("'", "''")), AppRuntime.Database)
+            Using adp As New OleDbDataAdapter(String.Format("SELECT * FROM Script_Info where ScriptKey='{0}'", TextBox_ScriptKey.Text.Replace("'", "''")), AppRuntime.Database)
                 Using dsExcel As New DataSet
                     adp.Fill(dsExcel)
                     Using table As DataTable = dsExcel.Tables(0)
                         ' No row for this key inserts a new record. Otherwise the existing record
                         ' is overwritten with the new version, data, forced-upgrade flag and log.
                         If table.Rows.Count = 0 Then
-                            If AppRuntime.ExecuteCommand(String.Format("INSERT INTO Table1 (ScriptKey,ScriptVersion,ScriptData,IsForcedUpgrade,Version_log) VALUES('{0}','{1}','{2}','{3}','{4}')", TextBox_ScriptKey.Text.Replace("'", "''"), (Val(TextBox_Version.Text) + 1).ToString(), Convert.ToBase64String(data), CheckBox_ForcedUpgrade.Checked, TextBox_VersionLog.Text.Replace("'", "''"))) Then
+                            If AppRuntime.ExecuteCommand(String.Format("INSERT INTO Script_Info (ScriptKey,Version,ScriptFile,IsForcedUpgrade,VersionLog) VALUES('{0}','{1}','{2}','{3}','{4}')", TextBox_ScriptKey.Text.Replace("'", "''"), (Val(TextBox_Version.Text) + 1).ToString(), Convert.ToBase64String(data), CheckBox_ForcedUpgrade.Checked, TextBox_VersionLog.Text.Replace("'", "''"))) Then
                                 ' The box only advances after the database write succeeds. A
                                 ' failed save keeps the old number, so a retry builds a package
                                 ' with the same version.
@@ -142,7 +142,7 @@ Public Class Form_Script_Update
                                 Return False
                             End If
                         Else
-                            If AppRuntime.ExecuteCommand(String.Format("UPDATE Table1 SET ScriptVersion='{1}',ScriptData='{2}',IsForcedUpgrade='{3}',Version_log='{4}' WHERE ScriptKey = '{0}'", TextBox_ScriptKey.Text.Replace("'", "''"), (Val(TextBox_Version.Text) + 1).ToString(), Convert.ToBase64String(data), CheckBox_ForcedUpgrade.Checked, TextBox_VersionLog.Text.Replace("'", "''"))) Then
+                            If AppRuntime.ExecuteCommand(String.Format("UPDATE Script_Info SET Version='{1}',ScriptFile='{2}',IsForcedUpgrade='{3}',VersionLog='{4}' WHERE ScriptKey = '{0}'", TextBox_ScriptKey.Text.Replace("'", "''"), (Val(TextBox_Version.Text) + 1).ToString(), Convert.ToBase64String(data), CheckBox_ForcedUpgrade.Checked, TextBox_VersionLog.Text.Replace("'", "''"))) Then
                                 TextBox_Version.Text = Val(TextBox_Version.Text) + 1
                                 ScriptByte = data
                                 Return True

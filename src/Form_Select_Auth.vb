@@ -12,12 +12,12 @@ Public Class Form_Select_Auth
             ' Lines not exactly 15 characters are skipped silently; a repeated code is queried and
             ' listed again.
             If line.Length = 15 Then
-                Using da As New OleDbDataAdapter("select hwcode from auth where hwcode=? and scriptname=?", _
+                Using da As New OleDbDataAdapter("select KeyId from Key_List where KeyId=? and ScriptKey=?", _
                                                  AppRuntime.Database)
                     ' OLE DB parameters bind by position, so they must be added in the order of
                     ' the placeholders.
-                    da.SelectCommand.Parameters.AddWithValue("hwcode", line)
-                    da.SelectCommand.Parameters.AddWithValue("scriptname", Convert.ToString(ComboBox_ScriptName.SelectedValue))
+                    da.SelectCommand.Parameters.AddWithValue("KeyId", line)
+                    da.SelectCommand.Parameters.AddWithValue("ScriptKey", Convert.ToString(ComboBox_ScriptName.SelectedValue))
                     Using ds As New DataSet
                         da.Fill(ds)
                         Using dr As DataTable = ds.Tables(0)
@@ -32,15 +32,15 @@ Public Class Form_Select_Auth
     End Sub
     Private Sub Form_Select_Auth_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            Using da As New OleDbDataAdapter("select distinct scriptname from auth", AppRuntime.Database)
+            Using da As New OleDbDataAdapter("select ScriptName, ScriptKey from Script_List", AppRuntime.Database)
                 Using ds As New DataSet
                     da.Fill(ds)
                     su = ds.Tables(0)
                 End Using
             End Using
             ComboBox_ScriptName.DataSource = su
-            ComboBox_ScriptName.DisplayMember = "scriptname"
-            ComboBox_ScriptName.ValueMember = "scriptname"
+            ComboBox_ScriptName.DisplayMember = "ScriptName"
+            ComboBox_ScriptName.ValueMember = "ScriptKey"
         Catch ex As Exception
             MessageBox.Show(Err.Description, "错误", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -6,7 +6,7 @@ Public Class Frm_Batch
         Dim da As OleDb.OleDbDataAdapter
         Dim ds As DataSet
         Try
-            da = New OleDb.OleDbDataAdapter("SELECT * FROM [Table_ScriptName]", AppRuntime.Database)
+            da = New OleDb.OleDbDataAdapter("SELECT * FROM Script_List", AppRuntime.Database)
             ds = New DataSet
             da.Fill(ds)
             dt = ds.Tables(0)
@@ -14,7 +14,7 @@ Public Class Frm_Batch
             ds.Dispose()
             ComboBox_ScriptName.DataSource = dt
             ComboBox_ScriptName.DisplayMember = "ScriptName"
-            ComboBox_ScriptName.ValueMember = "ScriptID"
+            ComboBox_ScriptName.ValueMember = "ScriptKey"
         Catch ex As Exception
             MessageBox.Show(Err.Description, "窗体加载错误", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -40,8 +40,8 @@ Public Class Frm_Batch
             id = i.Trim
             ' Other lines, blank ones included, are skipped without notice.
             If id.Length = 40 AndAlso id.All(AddressOf Char.IsLetterOrDigit) Then
-                ' Each script has its own table, named by its ScriptID.
-                da = New OleDb.OleDbDataAdapter(String.Format("SELECT * FROM [{0}] WHERE DeviceID=""{1}""", ComboBox_ScriptName.SelectedValue, id), AppRuntime.Database)
+                ' The script's rows in Auth_List, one per device.
+                da = New OleDb.OleDbDataAdapter(String.Format("SELECT * FROM Auth_List WHERE ScriptKey=""{0}"" AND UserCode=""{1}""", ComboBox_ScriptName.SelectedValue, id), AppRuntime.Database)
                 ds = New DataSet
                 da.Fill(ds)
                 dt = ds.Tables(0)
@@ -49,9 +49,9 @@ Public Class Frm_Batch
                 ds.Dispose()
                 ' A repeated id finds the row inserted earlier and is updated, not added twice.
                 If dt.Rows.Count > 0 Then
-                    AppRuntime.ExecuteCommand(String.Format("UPDATE [{0}] SET OutTime=""{1}"" WHERE DeviceID=""{2}""", ComboBox_ScriptName.SelectedValue, outtime, id))
+                    AppRuntime.ExecuteCommand(String.Format("UPDATE Auth_List SET ExpiredTime=""{1}"" WHERE ScriptKey=""{0}"" AND UserCode=""{2}""", ComboBox_ScriptName.SelectedValue, outtime, id))
                 Else
-                    AppRuntime.ExecuteCommand(String.Format("INSERT INTO [{0}] (DeviceID,OutTime) VALUES (""{1}"", ""{2}"")", ComboBox_ScriptName.SelectedValue, id, outtime))
+                    AppRuntime.ExecuteCommand(String.Format("INSERT INTO Auth_List (ScriptKey,UserCode,ExpiredTime) VALUES (""{0}"", ""{1}"", ""{2}"")", ComboBox_ScriptName.SelectedValue, id, outtime))
                 End If
             End If
         Next

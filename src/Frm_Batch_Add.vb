@@ -5,15 +5,15 @@ Public Class Frm_Batch_Add
     Dim dt As DataTable
     Private Sub Frm_GenerateAuthCode_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
-            Using objDataAdapter As New OleDbDataAdapter("SELECT * FROM T_SEVER", AppRuntime.Database)
+            Using objDataAdapter As New OleDbDataAdapter("SELECT * FROM Script_List", AppRuntime.Database)
                 Using ds As New DataSet
                     objDataAdapter.Fill(ds)
                     dt = ds.Tables(0)
                 End Using
             End Using
             ComboBox_ScriptName.DataSource = dt
-            ComboBox_ScriptName.DisplayMember = "ServerName"
-            ComboBox_ScriptName.ValueMember = "ID"
+            ComboBox_ScriptName.DisplayMember = "ScriptName"
+            ComboBox_ScriptName.ValueMember = "ScriptKey"
         Catch ex As Exception
             MessageBox.Show(Err.Description, "错误", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -35,7 +35,7 @@ Public Class Frm_Batch_Add
             ' notice.
             If line.Length = 40 Then
                 Dim sqlLine As String = line.Replace("'", "''")
-                Using objDataAdapter As New OleDbDataAdapter(String.Format("SELECT * FROM Auth where Auth='{0}' AND ServerID={1}", sqlLine, ComboBox_ScriptName.SelectedValue), AppRuntime.Database)
+                Using objDataAdapter As New OleDbDataAdapter(String.Format("SELECT * FROM Auth_List where UserCode='{0}' AND ScriptKey='{1}'", sqlLine, ComboBox_ScriptName.SelectedValue), AppRuntime.Database)
                     Using ds As New DataSet
                         objDataAdapter.Fill(ds)
                         Using dt As DataTable = ds.Tables(0)
@@ -43,13 +43,13 @@ Public Class Frm_Batch_Add
                                 ' An expired licence restarts from now, and an active one is
                                 ' extended from its current end. Dates count in days, so h/24
                                 ' turns hours into days: h=6 adds 0.25.
-                                If Now > dt.Rows(0).Item("AuthTime") Then
-                                    AppRuntime.ExecuteCommand(String.Format("update Auth set AuthTime=Now()+{0}/(24) WHERE Auth='{1}' AND ServerID={2}", h, sqlLine, ComboBox_ScriptName.SelectedValue))
+                                If Now > dt.Rows(0).Item("ExpiredTime") Then
+                                    AppRuntime.ExecuteCommand(String.Format("update Auth_List set ExpiredTime=Now()+{0}/(24) WHERE UserCode='{1}' AND ScriptKey='{2}'", h, sqlLine, ComboBox_ScriptName.SelectedValue))
                                 Else
-                                    AppRuntime.ExecuteCommand(String.Format("update Auth set AuthTime=AuthTime+{0}/(24) WHERE Auth='{1}' AND ServerID={2}", h, sqlLine, ComboBox_ScriptName.SelectedValue))
+                                    AppRuntime.ExecuteCommand(String.Format("update Auth_List set ExpiredTime=ExpiredTime+{0}/(24) WHERE UserCode='{1}' AND ScriptKey='{2}'", h, sqlLine, ComboBox_ScriptName.SelectedValue))
                                 End If
                             Else
-                                AppRuntime.ExecuteCommand(String.Format("insert into Auth (Auth,AuthTime,ServerID) values('{0}',Now()+{1}/(24),{2})", sqlLine, h, ComboBox_ScriptName.SelectedValue))
+                                AppRuntime.ExecuteCommand(String.Format("insert into Auth_List (UserCode,ExpiredTime,ScriptKey) values('{0}',Now()+{1}/(24),'{2}')", sqlLine, h, ComboBox_ScriptName.SelectedValue))
                             End If
                         End Using
                     End Using

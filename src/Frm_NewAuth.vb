@@ -66,7 +66,7 @@ Public Class Frm_NewAuth
         End If
         ' Runs until RR codes are stored. An insert that reports failure is retried with a fresh
         ' key, so TT only rises on success.
-        While 1
+        While TT < RR
             Dim key As String = System.Guid.NewGuid.ToString
             key = key.ToUpper()
             key = key.Replace("-", "")
@@ -74,7 +74,7 @@ Public Class Frm_NewAuth
             key = Mid(key, 1, 15)
             ' The database gets the combo's SelectedValue, while the folders and QR labels use its
             ' display Text.
-            If LicenseService.AppRuntime.ExecuteCommand(String.Format("INSERT INTO pgpAuthCode(ScriptName, Code, TimeOut, Remarks) VALUES('{0}', '{1}', '{2}', '{3}')", SqlText(ComboBox_ScriptName.SelectedValue), SqlText(key), SqlText(TextBox_TimeOut.Text), SqlText(TextBox_Remarks.Text))) Then
+            If LicenseService.AppRuntime.ExecuteCommand(String.Format("INSERT INTO Key_List(ScriptKey, KeyId, TimeOut, Remarks) VALUES('{0}', '{1}', '{2}', '{3}')", SqlText(ComboBox_ScriptName.SelectedValue), SqlText(key), SqlText(TextBox_TimeOut.Text), SqlText(TextBox_Remarks.Text))) Then
                 TT = TT + 1
                 OOcode = OOcode & key & vbNewLine
                 If CheckBox_QD.Checked Then
@@ -82,10 +82,6 @@ Public Class Frm_NewAuth
                     Dim qrPath As String = Application.StartupPath & "\" & QB & "\" & key & "\pgp.png"
                     System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(qrPath))
                     myQrCode.Save(qrPath, System.Drawing.Imaging.ImageFormat.Png)
-                End If
-                ' This is checked after counting, so a count of 0 still produces one code.
-                If TT >= RR Then
-                    Exit While
                 End If
             End If
         End While

@@ -177,7 +177,7 @@ Public Class _Form_Main
             MessageBox.Show(Err.Description, "异常", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         If form.ShowDialog = DialogResult.OK Then
-            AppRuntime.ExecuteCommand(String.Format("update Script_List set ScriptKey = '{0}', ScriptName = '{1}', FreeTrial = {2}, FreeTime = '{3}'", SqlEscape(form.TextBox_ScriptKey.Text), SqlEscape(form.TextBox_ScriptName.Text), form.CheckBox_FreeTrial.Checked, SqlEscape(form.TextBox_FreeTime.Text)))
+            AppRuntime.ExecuteCommand(String.Format("update Script_List set ScriptKey = '{0}', ScriptName = '{1}', FreeTrial = {2}, FreeTime = '{3}' where ScriptKey = '{0}'", SqlEscape(form.TextBox_ScriptKey.Text), SqlEscape(form.TextBox_ScriptName.Text), form.CheckBox_FreeTrial.Checked, SqlEscape(form.TextBox_FreeTime.Text)))
             ListBox_Scriptload()
         End If
         form.Dispose()
@@ -216,7 +216,7 @@ Public Class _Form_Main
                     While oleDbDataReader.Read()
                         form.TextBox_Version.Text = oleDbDataReader("Version")
                         form.TextBox_VersionLog.Text = oleDbDataReader("VersionLog")
-                        form.ScriptByte = Convert.FromBase64String(oleDbDataReader("Script"))
+                        form.ScriptByte = Convert.FromBase64String(oleDbDataReader("ScriptFile"))
                         form.Label_SctiptSize.Text = form.ScriptByte.Length & " Bytes"
                     End While
                 End Using
@@ -255,7 +255,7 @@ Public Class _Form_Main
         Dim IsText As Boolean = False
         Select Case ComboBox_Select_Tables.SelectedIndex
             Case 0
-                cmd = "User_List"
+                cmd = "Script_List"
                 Select Case ComboBox_Select_Col.Text
                     Case "用户"
                         LimitCol = "ScriptKey"

@@ -81,7 +81,8 @@ Public Class Frm_NewAuth
                     Dim myQrCode = LicenseService.AppRuntime.CreateLabeledQrCode(key, ComboBox_ScriptName.Text, TimeConver(CInt(TextBox_TimeOut.Text) * 3600))
                     Dim qrPath As String = Application.StartupPath & "\" & QB & "\" & key & "\pgp.png"
                     System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(qrPath))
-                    myQrCode.Save(qrPath, System.Drawing.Imaging.ImageFormat.Png)
+                    ' GDI+ writes the file by the path as given, so it gets the system's separators.
+                    myQrCode.Save(qrPath.Replace("\", Path.DirectorySeparatorChar), System.Drawing.Imaging.ImageFormat.Png)
                 End If
             End If
         End While

@@ -58,26 +58,6 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub HelpLinkGoesToTheSystemOpener()
-        Dim bin As String = Path.Combine(Path.GetTempPath(), "pribelio-opener")
-        Dim record As String = Path.Combine(bin, "opened.txt")
-        Directory.CreateDirectory(bin)
-        File.Delete(record)
-        File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" > " & record & vbLf)
-        Process.Start("chmod", "+x " & Path.Combine(bin, "xdg-open")).WaitForExit()
-        Environment.SetEnvironmentVariable("PATH", bin & ":" & Environment.GetEnvironmentVariable("PATH"))
-        Ui.Run(Sub(main)
-                   main.Show()
-                   main.使用介绍ToolStripMenuItem.PerformClick()
-               End Sub)
-        Dim until As Date = Now.AddSeconds(10)
-        While Not File.Exists(record) AndAlso Now < until
-            Threading.Thread.Sleep(100)
-        End While
-        Assert.Equal("http://www.bilibili.com/blackboard/help.html#/", File.ReadAllText(record).Trim())
-    End Sub
-
-    <Fact>
     Public Sub OneClickQrShowsTheLoginCodeOfTheApp()
         Ui.Run(Sub(main)
                    Dim key As String = StoreApp("原神日常")

@@ -136,7 +136,12 @@ Namespace Global.System.Data.OleDb
             Return Inner.Fill(dataSet)
         End Function
 
+        ' A row still in edit is ended first: Windows' grid ends it when the form validates,
+        ' Mono's leaves it open.
         Public Function Update(table As DataTable) As Integer
+            For Each row As DataRow In table.Rows
+                If row.HasVersion(DataRowVersion.Proposed) Then row.EndEdit()
+            Next
             Return Inner.Update(table)
         End Function
 

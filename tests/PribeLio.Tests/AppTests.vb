@@ -115,7 +115,6 @@ Public Class AppTests
                    main.Button_Select.PerformClick()
                    main.DataGridView_Select.Rows(0).Cells("UserCode").Value = "D9"
                    main.DataGridView_Select.Rows(0).Cells("ExpiredTime").Value = New Date(2030, 1, 2)
-                   main.BindingContext(main.DataGridView_Select.DataSource).EndCurrentEdit()
                    Answer(Press(DialogResult.OK))
                    main.Button_Save.PerformClick()
                    Dim row As DataRow = Query("select * from Auth_List").Rows(0)

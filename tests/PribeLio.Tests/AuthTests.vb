@@ -47,7 +47,7 @@ Public Class AuthTests
                    form.Button_Made.PerformClick()
                    Assert.Equal("", form.TextBox_Code.Text)
                    Assert.Equal(0, Query("select * from Key_List").Rows.Count)
-                   Directory.Delete(Path.Combine(Application.StartupPath, Directory.GetDirectories(Application.StartupPath, "20*").Single()), True)
+                   Directory.Delete(Directory.GetDirectories(Application.StartupPath, "20*").Single(), True)
                End Sub)
     End Sub
 

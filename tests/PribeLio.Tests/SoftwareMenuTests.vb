@@ -1,4 +1,16 @@
 Public Class SoftwareMenuTests
+    ''' <summary>
+    ''' Puts the config members back to the start's defaults.
+    ''' </summary>
+    Private Shared Sub ForgetConfig()
+        AppRuntime.IsDemoMode = False
+        AppRuntime.ClientCode = ""
+        AppRuntime.ProductName = ""
+        AppRuntime.AdminContact = "47955"
+        AppRuntime.SupportEmail = ""
+        AppRuntime.Salt = ""
+    End Sub
+
     <Fact>
     Public Sub ConfigIsStoredShownAgainAndReadBackLoginKeyOnlyWhenConfirmed()
         Ui.Run(Sub(main)
@@ -18,11 +30,7 @@ Public Class SoftwareMenuTests
                    Assert.Equal({"改变系统登录KEY会导致客户端登录失败", "保存成功"}, Messages)
                    Assert.Equal("", AppRuntime.Salt)
 
-                   AppRuntime.IsDemoMode = False
-                   AppRuntime.ClientCode = ""
-                   AppRuntime.ProductName = ""
-                   AppRuntime.AdminContact = "47955"
-                   AppRuntime.SupportEmail = ""
+                   ForgetConfig()
                    AppRuntime.ReadSettings()
                    Assert.Equal({"True", "api-key", "auth.example.test", "80", "https://buy.example/card", ""},
                                 {CStr(AppRuntime.IsDemoMode), AppRuntime.ClientCode, AppRuntime.ProductName, AppRuntime.AdminContact, AppRuntime.SupportEmail, AppRuntime.Salt})
@@ -39,12 +47,7 @@ Public Class SoftwareMenuTests
                    AppRuntime.ReadSettings()
                    Assert.Equal("new-salt", AppRuntime.Salt)
 
-                   AppRuntime.IsDemoMode = False
-                   AppRuntime.ClientCode = ""
-                   AppRuntime.ProductName = ""
-                   AppRuntime.AdminContact = "47955"
-                   AppRuntime.SupportEmail = ""
-                   AppRuntime.Salt = ""
+                   ForgetConfig()
                End Sub)
     End Sub
 

@@ -35,8 +35,13 @@ Public Module Ui
         Dim done As IAsyncResult = Marshal.BeginInvoke(
             Sub()
                 Try
-                    If AppRuntime.Database Is Nothing Then File.Delete(Path.Combine(Application.StartupPath, "PribeLio.mdb"))
-                    Dim main As _Form_Main = If(AppRuntime.Database Is Nothing, Program.Start(), New _Form_Main)
+                    Dim main As _Form_Main
+                    If AppRuntime.Database Is Nothing Then
+                        File.Delete(Path.Combine(Application.StartupPath, "PribeLio.mdb"))
+                        main = Program.Start()
+                    Else
+                        main = New _Form_Main
+                    End If
                     AppRuntime.IpLookupUrl = "http://127.0.0.1:47955/"
                     For Each table As String In {"Script_List", "Script_Info", "Key_List", "Auth_List", "Auth_Logs", "Settings"}
                         AppRuntime.ExecuteCommand("delete from " & table)

@@ -5,9 +5,8 @@ Public Class Form_Select_Auth
     Dim su As DataTable
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         TextBox_Code.Text = ""
-        ' Split with vbCrLf breaks only at the carriage return, so every line after the first
-        ' keeps a leading line feed; Trim removes it before the length check.
-        For Each line As String In TextBox_AuthCode.Text.Split(vbCrLf)
+        ' Split at the line feed; Trim removes a carriage return before the length check.
+        For Each line As String In TextBox_AuthCode.Text.Split(vbLf)
             line = line.Trim()
             ' Lines not exactly 15 characters are skipped silently; a repeated code is queried and
             ' listed again.

@@ -33,9 +33,8 @@ Public Class Frm_Batch
         End If
         ' The picker's custom format makes this a yyyy-MM-dd string without time.
         outtime = DateTimePicker_OutTime.Text
-        ' Split uses only the first character of vbCrLf, so later lines keep a leading line feed;
-        ' Trim removes it.
-        deviceid = TextBox_DeviceID.Text.Split(vbCrLf)
+        ' Split at the line feed; Trim removes a carriage return before it.
+        deviceid = TextBox_DeviceID.Text.Split(vbLf)
         For Each i As String In deviceid
             id = i.Trim
             ' Other lines, blank ones included, are skipped without notice.

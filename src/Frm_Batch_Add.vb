@@ -28,8 +28,8 @@ Public Class Frm_Batch_Add
         End If
         ' Val yields 0 for text that is not a number, so h can be 0.
         Dim h As Integer = Val(TextBox_h.Text)
-        ' Splitting on CR alone leaves each LF at the start of the next piece; Trim removes it.
-        For Each line As String In TextBox_DeviceID.Text.Split(vbCr)
+        ' Split at the line feed; Trim removes a carriage return before it.
+        For Each line As String In TextBox_DeviceID.Text.Split(vbLf)
             line = line.Trim
             ' Only IDs of exactly 40 characters are processed; other lines are skipped without
             ' notice.

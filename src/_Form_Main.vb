@@ -296,6 +296,7 @@ Public Class _Form_Main
                         IsText = True
                     Case "恒定码"
                         LimitCol = "UserCode"
+                        IsText = True
                 End Select
             Case 3
                 cmd = "Auth_Logs"

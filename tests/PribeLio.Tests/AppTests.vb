@@ -92,7 +92,7 @@ Public Class AppTests
                    AppRuntime.ExecuteCommand(String.Format("insert into Key_List (KeyId, ScriptKey) values ('ABC', '{0}'), ('DEF', 'X')", key))
                    AppRuntime.ExecuteCommand(String.Format("insert into Auth_List (ScriptName, ScriptKey, UserCode) values ('甲', '{0}', 'D1'), ('乙', 'X', 'D2')", key))
                    AppRuntime.ExecuteCommand(String.Format("insert into Auth_Logs (ScriptName, ScriptKey, KeyId) values ('甲', '{0}', 'ABC'), ('乙', 'X', 'DEF')", key))
-                   For Each search In {({0, "应用名", "甲"}), ({1, "卡密", "abc"}), ({2, "应用", "甲"}), ({3, "卡密", "ABC"})}
+                   For Each search In {({0, "应用名", "甲"}), ({1, "卡密", "abc"}), ({2, "恒定码", "D1"}), ({3, "卡密", "ABC"})}
                        main.ComboBox_Select_Tables.SelectedIndex = search(0)
                        main.TextBox_Select.Text = ""
                        main.Button_Select.PerformClick()

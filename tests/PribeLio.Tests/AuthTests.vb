@@ -59,7 +59,7 @@ Public Class AuthTests
                    Dim form As New Frm_Batch
                    form.Show()
                    form.ComboBox_ScriptName.SelectedValue = app
-                   form.TextBox_DeviceID.Text = String.Join(vbCrLf, DeviceA, "too-short", DeviceB, DeviceB.Replace("2", "!"), DeviceB)
+                   form.TextBox_DeviceID.Text = String.Join(vbLf, DeviceA & vbCr, "too-short", DeviceB, DeviceB.Replace("2", "!"), DeviceB)
                    form.DateTimePicker_OutTime.Value = New Date(2030, 5, 6)
                    Answer(Press(DialogResult.OK))
                    form.Button_Auth.PerformClick()
@@ -87,7 +87,7 @@ Public Class AuthTests
                    form.ComboBox_ScriptName.SelectedValue = app
                    form.TextBox_h.Text = "6"
                    Dim fresh As String = New String("c"c, 40)
-                   form.TextBox_DeviceID.Text = String.Join(vbCrLf, DeviceA, DeviceB, fresh, "short")
+                   form.TextBox_DeviceID.Text = String.Join(vbLf, DeviceA, DeviceB & vbCr, fresh, "short")
                    Answer(Press(DialogResult.OK))
                    form.Button_Auth.PerformClick()
                    Dim ends = Query("select * from Auth_List").Rows.Cast(Of DataRow).ToDictionary(Function(r) CStr(r("UserCode")), Function(r) CDate(r("ExpiredTime")))
@@ -107,7 +107,7 @@ Public Class AuthTests
                    Dim form As New Form_Select_Auth
                    form.Show()
                    form.ComboBox_ScriptName.SelectedValue = app
-                   form.TextBox_AuthCode.Text = String.Join(vbCrLf, "BBBBBBBBBBBBBBB", "AAAAAAAAAAAAAAA", "AAAA", "CCCCCCCCCCCCCCC")
+                   form.TextBox_AuthCode.Text = String.Join(vbLf, "BBBBBBBBBBBBBBB", "AAAAAAAAAAAAAAA" & vbCr, "AAAA", "CCCCCCCCCCCCCCC")
                    form.Button1.PerformClick()
                    Assert.Equal("AAAAAAAAAAAAAAA" & vbCrLf, form.TextBox_Code.Text)
                End Sub)

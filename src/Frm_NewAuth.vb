@@ -64,8 +64,8 @@ Public Class Frm_NewAuth
         If System.IO.Directory.Exists(Application.StartupPath & "\" & QB) = False Then
             System.IO.Directory.CreateDirectory(Application.StartupPath & "\" & QB)
         End If
-        ' Runs until RR codes are stored. An insert that reports failure is retried with a fresh
-        ' key, so TT only rises on success.
+        ' Runs until RR codes are stored. An insert that reports failure ends the run with a
+        ' message, keeping the codes stored so far, so TT only rises on success.
         While TT < RR
             Dim key As String = System.Guid.NewGuid.ToString
             key = key.ToUpper()
@@ -83,7 +83,11 @@ Public Class Frm_NewAuth
                     System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(qrPath))
                     ' GDI+ writes the file by the path as given, so it gets the system's separators.
                     myQrCode.Save(qrPath.Replace("\", Path.DirectorySeparatorChar), System.Drawing.Imaging.ImageFormat.Png)
+                    myQrCode.Dispose()
                 End If
+            Else
+                MsgBox("卡密写入失败")
+                Exit While
             End If
         End While
         TextBox_Code.Text = OOcode

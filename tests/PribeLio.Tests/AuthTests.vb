@@ -47,7 +47,17 @@ Public Class AuthTests
                    form.Button_Made.PerformClick()
                    Assert.Equal("", form.TextBox_Code.Text)
                    Assert.Equal(0, Query("select * from Key_List").Rows.Count)
-                   Directory.Delete(Directory.GetDirectories(Application.StartupPath, "20*").Single(), True)
+
+                   AppRuntime.ExecuteCommand("create trigger refuse before insert on Key_List begin select raise(abort, 'refused'); end")
+                   form.TextBox_Number.Text = "2"
+                   Answer(Press(DialogResult.OK))
+                   form.Button_Made.PerformClick()
+                   AppRuntime.ExecuteCommand("drop trigger refuse")
+                   Assert.Equal({"缺少参数", "卡密写入失败"}, Messages)
+                   Assert.Equal("", form.TextBox_Code.Text)
+                   For Each folder As String In Directory.GetDirectories(Application.StartupPath, "20*")
+                       Directory.Delete(folder, True)
+                   Next
                End Sub)
     End Sub
 

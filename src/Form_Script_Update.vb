@@ -168,9 +168,10 @@ Public Class Form_Script_Update
             .RestoreDirectory = True
             .ShowDialog()
 
-            If .FileName <> "" Then
-                ' The chosen name's last extension is replaced with .lua.xxt.
-                My.Computer.FileSystem.WriteAllBytes(Path.GetDirectoryName(.FileName) & "\" & Path.GetFileNameWithoutExtension(.FileName) & ".lua.xxt", ScriptByte, False)
+            ' Nothing is written before a package has been stored or loaded.
+            If .FileName <> "" And ScriptByte IsNot Nothing Then
+                ' A name ending in .lua.xxt is kept; otherwise its last extension is replaced with .lua.xxt.
+                My.Computer.FileSystem.WriteAllBytes(IIf(.FileName.ToLower().EndsWith(".lua.xxt"), .FileName, Path.GetDirectoryName(.FileName) & "\" & Path.GetFileNameWithoutExtension(.FileName) & ".lua.xxt"), ScriptByte, False)
             End If
         End With
     End Sub

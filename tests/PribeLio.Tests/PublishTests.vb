@@ -64,20 +64,29 @@ Public Class PublishTests
                End Sub)
     End Sub
 
+    Private Shared Function SaveAs(form As Form_Script_Update, name As String) As Action(Of Form)
+        Return Sub(dialog)
+                   Dim field = Function(member As String) GetType(FileDialog).GetField(member, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form.SaveFileDialog1)
+                   CType(field("fileNameComboBox"), ComboBox).Text = name
+                   CType(field("openSaveButton"), Button).PerformClick()
+               End Sub
+    End Function
+
     <Fact>
     Public Sub ExportWritesTheStoredPackage()
         Dim target As String = Path.Combine(Path.GetTempPath(), "pribelio-export")
         File.Delete(target & ".lua.xxt")
         Ui.Run(Sub(main)
                    Dim key As String = StoreApp("甲")
+                   Dim empty As Form_Script_Update = OpenUpdate(main, StoreApp("乙"))
+                   Answer(SaveAs(empty, target & ".bin"))
+                   empty.Button_OutPut.PerformClick()
+                   Assert.False(File.Exists(target & ".lua.xxt"))
+                   empty.Dispose()
                    AppRuntime.ExecuteCommand(String.Format("insert into Script_Info (ScriptKey, Version, VersionLog, ScriptFile) values ('{0}', 4, '日志', '{1}')", key, Convert.ToBase64String({1, 2, 3})))
                    Dim form As Form_Script_Update = OpenUpdate(main, key)
                    Assert.Equal({"4", "日志", "3 Bytes"}, {form.TextBox_Version.Text, form.TextBox_VersionLog.Text, form.Label_SctiptSize.Text})
-                   Answer(Sub(dialog)
-                              Dim field = Function(name As String) GetType(FileDialog).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form.SaveFileDialog1)
-                              CType(field("fileNameComboBox"), ComboBox).Text = target & ".bin"
-                              CType(field("openSaveButton"), Button).PerformClick()
-                          End Sub)
+                   Answer(SaveAs(form, target & ".bin"))
                    form.Button_OutPut.PerformClick()
                End Sub)
         Assert.Equal(New Byte() {1, 2, 3}, File.ReadAllBytes(target & ".lua.xxt"))

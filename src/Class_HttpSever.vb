@@ -65,6 +65,7 @@ Public Class Class_HttpSever
             inputStream = req.InputStream
             postStr = New StreamReader(inputStream, System.Text.Encoding.GetEncoding("utf-8")).ReadToEnd()
         Catch ex As Exception
+            ctx.Response.Abort()
             Return
         End Try
         Dim byteOutput As Byte() = System.Text.Encoding.UTF8.GetBytes(StringTable.TwTuBNbqdM(260))
@@ -171,7 +172,7 @@ Public Class Class_HttpSever
                             Select Case Split(req.Url.AbsolutePath.ToLower(), "/")(2)
                                 Case StringTable.TwTuBNbqdM(814)
                                     If _PostText(StringTable.TwTuBNbqdM(428)) Is Nothing Then
-                                        byteOutput = System.Text.Encoding.UTF8.GetBytes(JsonConvert.SerializeObject(QueryToJson(String.Format(StringTable.TwTuBNbqdM(1636), SqlValue(_PostText("DeviceID")))).ToString))
+                                        byteOutput = System.Text.Encoding.UTF8.GetBytes(JsonConvert.SerializeObject(QueryToJson(String.Format(StringTable.TwTuBNbqdM(1636), SqlValue(_PostText("DeviceID"))))))
                                     Else
                                         byteOutput = System.Text.Encoding.UTF8.GetBytes(JsonConvert.SerializeObject(QueryToJson(String.Format(StringTable.TwTuBNbqdM(1738), SqlValue(_PostText(StringTable.TwTuBNbqdM(428))), SqlValue(_PostText("DeviceID"))))))
                                     End If
@@ -203,7 +204,7 @@ Public Class Class_HttpSever
             output.Close()
             output.Dispose()
         Catch ex As Exception
-
+            ctx.Response.Abort()
         End Try
     End Sub
 

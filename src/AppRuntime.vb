@@ -8,11 +8,11 @@ Namespace Global.LicenseService
     Public Module AppRuntime
         Public Database As OleDbConnection
         Public Salt As String = ""
-        Public ClientCode As String = ""
+        Public OpenApiKey As String = ""
         Public IsUnlimited As Boolean
-        Public IsDemoMode As Boolean
-        Public ProductName As String = ""
-        Public AdminContact As String = "47955"
+        Public OpenApiEnabled As Boolean
+        Public ServerIP As String = ""
+        Public ServerPort As String = "47955"
         Public SupportEmail As String = ""
         Public CompileUrl As String = "http://127.0.0.1:47956/"
         Public IpLookupUrl As String = "https://int.dpool.sina.com.cn/iplookup/iplookup.php?format=json"
@@ -25,8 +25,8 @@ Namespace Global.LicenseService
         Private ReadOnly UnixEpoch As New Date(1970, 1, 1, 0, 0, 0, DateTimeKind.Utc)
 
         ''' <summary>
-        ''' Reads the settings stored by WriteLog into the members above; a missing one keeps its
-        ''' default.
+        ''' Reads the settings stored by WriteSetting into the members above; a missing one keeps
+        ''' its default.
         ''' </summary>
         Public Sub ReadSettings()
             Dim stored As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
@@ -39,11 +39,11 @@ Namespace Global.LicenseService
             End Using
             Dim setting = Function(name As String, fallback As String) If(stored.ContainsKey(name), stored(name), fallback)
             Salt = setting("LoginKey", Salt)
-            ClientCode = setting("OpenApiKey", ClientCode)
+            OpenApiKey = setting("OpenApiKey", OpenApiKey)
             IsUnlimited = CBool(setting("SeverName", IsUnlimited))
-            IsDemoMode = CBool(setting("OpenAPI", IsDemoMode))
-            ProductName = setting("SeverIP", ProductName)
-            AdminContact = setting("SeverPort", AdminContact)
+            OpenApiEnabled = CBool(setting("OpenAPI", OpenApiEnabled))
+            ServerIP = setting("SeverIP", ServerIP)
+            ServerPort = setting("SeverPort", ServerPort)
             SupportEmail = setting("BuyLink", SupportEmail)
             CompileUrl = setting("CompileUrl", CompileUrl)
             IpLookupUrl = setting("IpLookupUrl", IpLookupUrl)
@@ -73,7 +73,7 @@ Namespace Global.LicenseService
         ''' <summary>
         ''' Stores one setting.
         ''' </summary>
-        Public Sub WriteLog(name As String, value As Object)
+        Public Sub WriteSetting(name As String, value As Object)
             If RunCommand("update Settings set [Value] = ? where Name = ?", CStr(value), name) = 0 Then
                 RunCommand("insert into Settings ([Value], Name) values (?, ?)", CStr(value), name)
             End If

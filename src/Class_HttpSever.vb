@@ -119,7 +119,7 @@ Public Class Class_HttpSever
 
                     Case StringTable.TwTuBNbqdM(348)
                         Dim _PostText As JObject = JObject.Parse(postStr)
-                        If Not AppRuntime.IsDemoMode Or CStr(_PostText(StringTable.TwTuBNbqdM(602))) <> AppRuntime.ComputeHashHex(AppRuntime.ClientCode, 32) Then
+                        If Not AppRuntime.OpenApiEnabled Or CStr(_PostText(StringTable.TwTuBNbqdM(602))) <> AppRuntime.ComputeHashHex(AppRuntime.OpenApiKey, 32) Then
                             byteOutput = System.Text.Encoding.UTF8.GetBytes(JsonConvert.SerializeObject(New JObject(New JProperty(StringTable.TwTuBNbqdM(546), 1), New JProperty(StringTable.TwTuBNbqdM(560), StringTable.TwTuBNbqdM(626)))))
                         Else
                             Select Case Split(req.Url.AbsolutePath.ToLower(), "/")(2)
@@ -138,7 +138,7 @@ Public Class Class_HttpSever
 
                     Case StringTable.TwTuBNbqdM(372)
                         Dim _PostText As JObject = JObject.Parse(postStr)
-                        If Not AppRuntime.IsDemoMode Or CStr(_PostText(StringTable.TwTuBNbqdM(602))) <> AppRuntime.ComputeHashHex(AppRuntime.ClientCode, 32) Then
+                        If Not AppRuntime.OpenApiEnabled Or CStr(_PostText(StringTable.TwTuBNbqdM(602))) <> AppRuntime.ComputeHashHex(AppRuntime.OpenApiKey, 32) Then
                             byteOutput = System.Text.Encoding.UTF8.GetBytes(JsonConvert.SerializeObject(New JObject(New JProperty(StringTable.TwTuBNbqdM(546), 1), New JProperty(StringTable.TwTuBNbqdM(560), StringTable.TwTuBNbqdM(626)))))
                         Else
                             Select Case Split(req.Url.AbsolutePath.ToLower(), "/")(2)
@@ -166,7 +166,7 @@ Public Class Class_HttpSever
 
                     Case StringTable.TwTuBNbqdM(392)
                         Dim _PostText As JObject = JObject.Parse(postStr)
-                        If Not AppRuntime.IsDemoMode Or CStr(_PostText(StringTable.TwTuBNbqdM(602))) <> AppRuntime.ComputeHashHex(AppRuntime.ClientCode, 32) Then
+                        If Not AppRuntime.OpenApiEnabled Or CStr(_PostText(StringTable.TwTuBNbqdM(602))) <> AppRuntime.ComputeHashHex(AppRuntime.OpenApiKey, 32) Then
                             byteOutput = System.Text.Encoding.UTF8.GetBytes(JsonConvert.SerializeObject(New JObject(New JProperty(StringTable.TwTuBNbqdM(546), 1), New JProperty(StringTable.TwTuBNbqdM(560), StringTable.TwTuBNbqdM(626)))))
                         Else
                             Select Case Split(req.Url.AbsolutePath.ToLower(), "/")(2)

@@ -93,7 +93,7 @@ Public Class Form_Script_Update
         ' The header carries the next version, the shown value plus one, matching the version
         ' AddScrip stores. With the box at 1, both the header and the record get 2.
         Base64Add += "Script:create_header(" + tLuaScript + ")" + vbCrLf + "-- " &
-            IIf(AppRuntime.ProductName = "", AppRuntime.AuthUrl, AppRuntime.ProductName) & " " & AppRuntime.AdminContact & "]]" &
+            IIf(AppRuntime.ServerIP = "", AppRuntime.AuthUrl, AppRuntime.ServerIP) & " " & AppRuntime.ServerPort & "]]" &
             "[[" & AppRuntime.Salt & "]]" &
             "[[" & TextBox_ScriptKey.Text & "]]" &
             (CInt(TextBox_Version.Text) + 1) & "," &

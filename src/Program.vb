@@ -10,7 +10,7 @@ Module Program
         AppRuntime.Database = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\PribeLio.mdb")
         AppRuntime.Database.Open()
         AppRuntime.ReadSettings()
-        Call New Class_HttpSever().Start(AppRuntime.AdminContact <> "80")
+        Call New Class_HttpSever().Start(AppRuntime.ServerPort <> "80")
         Return New _Form_Main
     End Function
 

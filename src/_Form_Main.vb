@@ -387,7 +387,7 @@ Public Class _Form_Main
         End If
         Dim form As New Form_QD
 
-        form.PictureBox_QD.Image = AppRuntime.CreateJsonQrCode("act.授权登录;" & IIf(AppRuntime.ProductName = "", AppRuntime.AuthUrl, AppRuntime.ProductName) & ";" & AppRuntime.AdminContact & ";" & Me.ListBox_Script.SelectedValue, Me.ListBox_Script.Text)
+        form.PictureBox_QD.Image = AppRuntime.CreateJsonQrCode("act.授权登录;" & IIf(AppRuntime.ServerIP = "", AppRuntime.AuthUrl, AppRuntime.ServerIP) & ";" & AppRuntime.ServerPort & ";" & Me.ListBox_Script.SelectedValue, Me.ListBox_Script.Text)
 
         form.Show()
     End Sub
@@ -395,10 +395,10 @@ Public Class _Form_Main
     Private Sub 配置ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles 配置ToolStripMenuItem.Click
         Dim form As New Form_Confg
         With form
-            .CheckBox_OpenAPI.Checked = AppRuntime.IsDemoMode
-            .TextBox_OpenApiKey.Text = AppRuntime.ClientCode
-            .TextBox_SeverIP.Text = IIf(AppRuntime.ProductName = "", AppRuntime.AuthUrl, AppRuntime.ProductName)
-            If AppRuntime.AdminContact = "80" Then
+            .CheckBox_OpenAPI.Checked = AppRuntime.OpenApiEnabled
+            .TextBox_OpenApiKey.Text = AppRuntime.OpenApiKey
+            .TextBox_SeverIP.Text = IIf(AppRuntime.ServerIP = "", AppRuntime.AuthUrl, AppRuntime.ServerIP)
+            If AppRuntime.ServerPort = "80" Then
                 .RadioButton_80.Checked = True
                 .RadioButton_47955.Checked = False
             Else
@@ -410,23 +410,23 @@ Public Class _Form_Main
 
         End With
         If form.ShowDialog = DialogResult.OK Then
-            AppRuntime.IsDemoMode = form.CheckBox_OpenAPI.Checked
-            AppRuntime.ClientCode = form.TextBox_OpenApiKey.Text
-            AppRuntime.ProductName = form.TextBox_SeverIP.Text
-            AppRuntime.AdminContact = IIf(form.RadioButton_80.Checked, "80", "47955")
+            AppRuntime.OpenApiEnabled = form.CheckBox_OpenAPI.Checked
+            AppRuntime.OpenApiKey = form.TextBox_OpenApiKey.Text
+            AppRuntime.ServerIP = form.TextBox_SeverIP.Text
+            AppRuntime.ServerPort = IIf(form.RadioButton_80.Checked, "80", "47955")
             AppRuntime.SupportEmail = form.TextBox_BuyLink.Text
             If AppRuntime.Salt <> form.TextBox_SetKey.Text Then
                 If MsgBox("改变系统登录KEY会导致客户端登录失败", MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
                     AppRuntime.Salt = form.TextBox_SetKey.Text
                 End If
             End If
-            AppRuntime.WriteLog("LoginKey", AppRuntime.Salt)
-            AppRuntime.WriteLog("OpenApiKey", AppRuntime.ClientCode)
-            AppRuntime.WriteLog("SeverName", AppRuntime.IsUnlimited)
-            AppRuntime.WriteLog("OpenAPI", AppRuntime.IsDemoMode)
-            AppRuntime.WriteLog("SeverIP", AppRuntime.ProductName)
-            AppRuntime.WriteLog("SeverPort", AppRuntime.AdminContact)
-            AppRuntime.WriteLog("BuyLink", AppRuntime.SupportEmail)
+            AppRuntime.WriteSetting("LoginKey", AppRuntime.Salt)
+            AppRuntime.WriteSetting("OpenApiKey", AppRuntime.OpenApiKey)
+            AppRuntime.WriteSetting("SeverName", AppRuntime.IsUnlimited)
+            AppRuntime.WriteSetting("OpenAPI", AppRuntime.OpenApiEnabled)
+            AppRuntime.WriteSetting("SeverIP", AppRuntime.ServerIP)
+            AppRuntime.WriteSetting("SeverPort", AppRuntime.ServerPort)
+            AppRuntime.WriteSetting("BuyLink", AppRuntime.SupportEmail)
             MessageBox.Show("保存成功", "提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
         form.Dispose()

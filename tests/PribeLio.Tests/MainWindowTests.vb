@@ -62,7 +62,7 @@ Public Class MainWindowTests
         Ui.Run(Sub(main)
                    Dim key As String = StoreApp("原神日常")
                    main.Show()
-                   AppRuntime.ProductName = "auth.example.test"
+                   AppRuntime.ServerIP = "auth.example.test"
                    main.Button_Script_QD.PerformClick()
                    Dim shown As Bitmap = Application.OpenForms.OfType(Of Form_QD).Single().PictureBox_QD.Image
                    Dim expected As Bitmap = AppRuntime.CreateJsonQrCode("act.授权登录;auth.example.test;47955;" & key, "原神日常")
@@ -72,7 +72,7 @@ Public Class MainWindowTests
                            Assert.Equal(expected.GetPixel(x, y), shown.GetPixel(x, y))
                        Next
                    Next
-                   AppRuntime.ProductName = ""
+                   AppRuntime.ServerIP = ""
                End Sub)
     End Sub
 

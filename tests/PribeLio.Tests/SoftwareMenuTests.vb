@@ -3,10 +3,10 @@ Public Class SoftwareMenuTests
     ''' Puts the config members back to the start's defaults.
     ''' </summary>
     Private Shared Sub ForgetConfig()
-        AppRuntime.IsDemoMode = False
-        AppRuntime.ClientCode = ""
-        AppRuntime.ProductName = ""
-        AppRuntime.AdminContact = "47955"
+        AppRuntime.OpenApiEnabled = False
+        AppRuntime.OpenApiKey = ""
+        AppRuntime.ServerIP = ""
+        AppRuntime.ServerPort = "47955"
         AppRuntime.SupportEmail = ""
         AppRuntime.Salt = ""
     End Sub
@@ -33,7 +33,7 @@ Public Class SoftwareMenuTests
                    ForgetConfig()
                    AppRuntime.ReadSettings()
                    Assert.Equal({"True", "api-key", "auth.example.test", "80", "https://buy.example/card", ""},
-                                {CStr(AppRuntime.IsDemoMode), AppRuntime.ClientCode, AppRuntime.ProductName, AppRuntime.AdminContact, AppRuntime.SupportEmail, AppRuntime.Salt})
+                                {CStr(AppRuntime.OpenApiEnabled), AppRuntime.OpenApiKey, AppRuntime.ServerIP, AppRuntime.ServerPort, AppRuntime.SupportEmail, AppRuntime.Salt})
 
                    Dim shown As String() = Nothing
                    Answer(Sub(f)

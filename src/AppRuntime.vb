@@ -119,18 +119,10 @@ Namespace Global.LicenseService
             Return CLng(Math.Floor((value.ToUniversalTime() - UnixEpoch).TotalSeconds))
         End Function
 
-        Public Function CreateJsonQrCode(text As String, label As String) As Bitmap
-            Return CreateQrCode(text, label)
-        End Function
-
-        Public Function CreateLabeledQrCode(key As String, name As String, duration As String) As Bitmap
-            Return CreateQrCode(key, name, duration)
-        End Function
-
         ''' <summary>
         ''' The QR code of the text, with each label on a line of its own under it.
         ''' </summary>
-        Private Function CreateQrCode(text As String, ParamArray labels As String()) As Bitmap
+        Public Function CreateQrCode(text As String, ParamArray labels As String()) As Bitmap
             Dim code As Bitmap = New QRCoder.QRCode(New QRCoder.QRCodeGenerator().CreateQrCode(text, QRCoder.QRCodeGenerator.ECCLevel.Q)).GetGraphic(8)
             Const LineHeight As Integer = 28
             Dim image As New Bitmap(code.Width, code.Height + LineHeight * labels.Length)

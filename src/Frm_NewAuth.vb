@@ -78,7 +78,7 @@ Public Class Frm_NewAuth
                 TT = TT + 1
                 OOcode = OOcode & key & vbNewLine
                 If CheckBox_QD.Checked Then
-                    Dim myQrCode = LicenseService.AppRuntime.CreateLabeledQrCode(key, ComboBox_ScriptName.Text, TimeConver(CInt(TextBox_TimeOut.Text) * 3600))
+                    Dim myQrCode = LicenseService.AppRuntime.CreateQrCode(key, ComboBox_ScriptName.Text, TimeConver(CInt(TextBox_TimeOut.Text) * 3600))
                     Dim qrPath As String = Application.StartupPath & "\" & QB & "\" & key & "\pgp.png"
                     System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(qrPath))
                     ' GDI+ writes the file by the path as given, so it gets the system's separators.

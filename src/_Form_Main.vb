@@ -387,7 +387,7 @@ Public Class _Form_Main
         End If
         Dim form As New Form_QD
 
-        form.PictureBox_QD.Image = AppRuntime.CreateJsonQrCode("act.授权登录;" & IIf(AppRuntime.ServerIP = "", AppRuntime.AuthUrl, AppRuntime.ServerIP) & ";" & AppRuntime.ServerPort & ";" & Me.ListBox_Script.SelectedValue, Me.ListBox_Script.Text)
+        form.PictureBox_QD.Image = AppRuntime.CreateQrCode("act.授权登录;" & IIf(AppRuntime.ServerIP = "", AppRuntime.AuthUrl, AppRuntime.ServerIP) & ";" & AppRuntime.ServerPort & ";" & Me.ListBox_Script.SelectedValue, Me.ListBox_Script.Text)
 
         form.Show()
     End Sub

@@ -65,7 +65,7 @@ Public Class MainWindowTests
                    AppRuntime.ServerIP = "auth.example.test"
                    main.Button_Script_QD.PerformClick()
                    Dim shown As Bitmap = Application.OpenForms.OfType(Of Form_QD).Single().PictureBox_QD.Image
-                   Dim expected As Bitmap = AppRuntime.CreateJsonQrCode("act.授权登录;auth.example.test;47955;" & key, "原神日常")
+                   Dim expected As Bitmap = AppRuntime.CreateQrCode("act.授权登录;auth.example.test;47955;" & key, "原神日常")
                    Assert.Equal(expected.Size, shown.Size)
                    For x As Integer = 0 To expected.Width - 1 Step 3
                        For y As Integer = 0 To expected.Height - 1 Step 3

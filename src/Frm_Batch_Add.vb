@@ -3,7 +3,7 @@ Imports LicenseService
 
 Public Class Frm_Batch_Add
     Dim dt As DataTable
-    Private Sub Frm_GenerateAuthCode_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Frm_Batch_Add_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             Using objDataAdapter As New OleDbDataAdapter("SELECT * FROM Script_List", AppRuntime.Database)
                 Using ds As New DataSet

@@ -436,7 +436,7 @@ Public Class _Form_Main
         Me.Close()
     End Sub
 
-    Private Sub 清理过期授权码ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles 批量清理授权码ToolStripMenuItem.Click
+    Private Sub 批量清理授权码ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles 批量清理授权码ToolStripMenuItem.Click
         Dim form As New Form_Select_Auth
         form.ShowDialog()
         form.Dispose()
@@ -455,13 +455,13 @@ Public Class _Form_Main
     Private Sub DataGridView_Select_CellContentClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles DataGridView_Select.CellContentClick
 
     End Sub
-    Private Sub 清理过期授权码ToolStripMenuItem_Click_1(ByVal sender As Object, ByVal e As EventArgs) Handles 批量授权ToolStripMenuItem.Click
+    Private Sub 批量授权ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles 批量授权ToolStripMenuItem.Click
         Dim form As New Frm_Batch
         form.ShowDialog()
         form.Dispose()
     End Sub
 
-    Private Sub 添加授权ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles 批量追加授权ToolStripMenuItem.Click
+    Private Sub 批量追加授权ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles 批量追加授权ToolStripMenuItem.Click
         Dim form As New Frm_Batch_Add
         form.ShowDialog()
         form.Dispose()
@@ -471,7 +471,7 @@ Public Class _Form_Main
         DataGridView_Select.RefreshEdit()
     End Sub
 
-    Private Sub SystemSettingToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem1.Click
+    Private Sub ToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem1.Click
         Dim form As New Form_Device_Clear
         form.ShowDialog()
         form.Dispose()

@@ -355,10 +355,10 @@ Public Class Class_HttpSever
                 Using ds As DataSet = New DataSet
                     da.Fill(ds)
                     Using dt As DataTable = ds.Tables(0)
-                        For Each xxk0 As DataRow In dt.Rows
+                        For Each row As DataRow In dt.Rows
                             Dim _tempj As JObject = New JObject
-                            For Each xxk As Data.DataColumn In dt.Columns
-                                _tempj.Add(New JProperty(xxk.Caption, IIf(Convert.IsDBNull(xxk0(xxk.Caption)), "", xxk0(xxk.Caption))))
+                            For Each column As Data.DataColumn In dt.Columns
+                                _tempj.Add(New JProperty(column.Caption, IIf(Convert.IsDBNull(row(column.Caption)), "", row(column.Caption))))
                             Next
                             _JArrayData.Add(_tempj)
                         Next
@@ -384,8 +384,8 @@ Public Class Class_HttpSever
                         For _i = (intPage - 1) * 50 To intPage * 50 - 1
                             If dt.Rows.Count >= _i + 1 Then
                                 Dim _JO As New JObject
-                                For Each xxk As Data.DataColumn In dt.Columns
-                                    _JO.Add(New JProperty(xxk.Caption, IIf(Convert.IsDBNull(dt.Rows(_i).Item(xxk.Caption)), "", dt.Rows(_i).Item(xxk.Caption))))
+                                For Each column As Data.DataColumn In dt.Columns
+                                    _JO.Add(New JProperty(column.Caption, IIf(Convert.IsDBNull(dt.Rows(_i).Item(column.Caption)), "", dt.Rows(_i).Item(column.Caption))))
                                 Next
                                 _JAD.Add(_JO)
                             End If

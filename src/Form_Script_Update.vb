@@ -86,13 +86,13 @@ Public Class Form_Script_Update
             '添加头部
             tLuaScript = AppRuntime.LicenseText.Replace(vbCrLf, "\n")
         End If
-        Dim Base64Add As String = ""
+        Dim tScriptText As String = ""
         If CheckBox_notbeen_require.Checked Then
-            Base64Add += ""
+            tScriptText += ""
         End If
         ' The header carries the next version, the shown value plus one, matching the version
         ' AddScrip stores. With the box at 1, both the header and the record get 2.
-        Base64Add += "Script:create_header(" + tLuaScript + ")" + vbCrLf + "-- " &
+        tScriptText += "Script:create_header(" + tLuaScript + ")" + vbCrLf + "-- " &
             IIf(AppRuntime.ServerIP = "", AppRuntime.AuthUrl, AppRuntime.ServerIP) & " " & AppRuntime.ServerPort & "]]" &
             "[[" & AppRuntime.Salt & "]]" &
             "[[" & TextBox_ScriptKey.Text & "]]" &
@@ -102,11 +102,11 @@ Public Class Form_Script_Update
             IIf(CheckBox_Offline_Auth.Checked, "true", "false") & "," &
             Val(ComboBox_Offline_Auth_Time.Text) & (")" & vbCrLf)
         ' The script body follows the header, so the header always comes first in the posted text.
-        Base64Add += File.ReadAllText(fileName)
+        tScriptText += File.ReadAllText(fileName)
         AppRuntime.LastRequestSucceeded = False
         ' The flag is cleared first so that only this request's outcome is read after the call,
         ' not a success left over from an earlier one.
-        Dim tdata As Byte() = AppRuntime.PostRequest("NewScript.lua.xxt", Base64Add, 300000L)
+        Dim tdata As Byte() = AppRuntime.PostRequest("NewScript.lua.xxt", tScriptText, 300000L)
         Try
             If AppRuntime.LastRequestSucceeded Then
                 Return tdata
@@ -124,9 +124,9 @@ Public Class Form_Script_Update
         Try
             ' Single quotes are doubled before the key goes into the SQL text.
             Using adp As New OleDbDataAdapter(String.Format("SELECT * FROM Script_Info where ScriptKey='{0}'", TextBox_ScriptKey.Text.Replace("'", "''")), AppRuntime.Database)
-                Using dsExcel As New DataSet
-                    adp.Fill(dsExcel)
-                    Using table As DataTable = dsExcel.Tables(0)
+                Using dataSet As New DataSet
+                    adp.Fill(dataSet)
+                    Using table As DataTable = dataSet.Tables(0)
                         ' No row for this key inserts a new record. Otherwise the existing record
                         ' is overwritten with the new version, data, forced-upgrade flag and log.
                         If table.Rows.Count = 0 Then

@@ -2,7 +2,7 @@ Imports System.Data.OleDb
 Imports LicenseService
 
 Public Class Form_Select_Auth
-    Dim su As DataTable
+    Dim dt As DataTable
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         TextBox_Code.Text = ""
         ' Split at the line feed; Trim removes a carriage return before the length check.
@@ -19,8 +19,8 @@ Public Class Form_Select_Auth
                     da.SelectCommand.Parameters.AddWithValue("ScriptKey", Convert.ToString(ComboBox_ScriptName.SelectedValue))
                     Using ds As New DataSet
                         da.Fill(ds)
-                        Using dr As DataTable = ds.Tables(0)
-                            If dr.Rows.Count > 0 Then
+                        Using table As DataTable = ds.Tables(0)
+                            If table.Rows.Count > 0 Then
                                 TextBox_Code.Text &= line & vbCrLf
                             End If
                         End Using
@@ -34,10 +34,10 @@ Public Class Form_Select_Auth
             Using da As New OleDbDataAdapter("select ScriptName, ScriptKey from Script_List", AppRuntime.Database)
                 Using ds As New DataSet
                     da.Fill(ds)
-                    su = ds.Tables(0)
+                    dt = ds.Tables(0)
                 End Using
             End Using
-            ComboBox_ScriptName.DataSource = su
+            ComboBox_ScriptName.DataSource = dt
             ComboBox_ScriptName.DisplayMember = "ScriptName"
             ComboBox_ScriptName.ValueMember = "ScriptKey"
         Catch ex As Exception

@@ -38,8 +38,7 @@ Public Class Frm_NewAuth
         Else
             ss = CStr(seconds) & "秒"
         End If
-        Dim str = sday & sh & sm & ss
-        Return str
+        Return sday & sh & sm & ss
     End Function
 
     ''' <summary>
@@ -55,18 +54,18 @@ Public Class Frm_NewAuth
             MsgBox("缺少参数")
             Exit Sub
         End If
-        Dim OOcode As String = ""
-        Dim RR As Integer = CInt(TextBox_Number.Text)
-        Dim TT As Integer = 0
+        Dim codes As String = ""
+        Dim count As Integer = CInt(TextBox_Number.Text)
+        Dim made As Integer = 0
         ' The folder is timestamp\script\duration\. For example, 25 hours is 90000 s, which gives
         ' "1天1小时".
-        Dim QB As String = Format(Now, "yyyyMMddHHmmss") & "\" & ComboBox_ScriptName.Text & "\" & TimeConver(CInt(TextBox_TimeOut.Text) * 3600) & "\"
-        If System.IO.Directory.Exists(Application.StartupPath & "\" & QB) = False Then
-            System.IO.Directory.CreateDirectory(Application.StartupPath & "\" & QB)
+        Dim folder As String = Format(Now, "yyyyMMddHHmmss") & "\" & ComboBox_ScriptName.Text & "\" & TimeConver(CInt(TextBox_TimeOut.Text) * 3600) & "\"
+        If System.IO.Directory.Exists(Application.StartupPath & "\" & folder) = False Then
+            System.IO.Directory.CreateDirectory(Application.StartupPath & "\" & folder)
         End If
-        ' Runs until RR codes are stored. An insert that reports failure ends the run with a
-        ' message, keeping the codes stored so far, so TT only rises on success.
-        While TT < RR
+        ' Runs until count codes are stored. An insert that reports failure ends the run with a
+        ' message, keeping the codes stored so far, so made only rises on success.
+        While made < count
             Dim key As String = System.Guid.NewGuid.ToString
             key = key.ToUpper()
             key = key.Replace("-", "")
@@ -75,11 +74,11 @@ Public Class Frm_NewAuth
             ' The database gets the combo's SelectedValue, while the folders and QR labels use its
             ' display Text.
             If LicenseService.AppRuntime.ExecuteCommand(String.Format("INSERT INTO Key_List(ScriptKey, KeyId, TimeOut, Remarks) VALUES('{0}', '{1}', '{2}', '{3}')", SqlText(ComboBox_ScriptName.SelectedValue), SqlText(key), SqlText(TextBox_TimeOut.Text), SqlText(TextBox_Remarks.Text))) Then
-                TT = TT + 1
-                OOcode = OOcode & key & vbNewLine
+                made = made + 1
+                codes = codes & key & vbNewLine
                 If CheckBox_QD.Checked Then
                     Dim myQrCode = LicenseService.AppRuntime.CreateQrCode(key, ComboBox_ScriptName.Text, TimeConver(CInt(TextBox_TimeOut.Text) * 3600))
-                    Dim qrPath As String = Application.StartupPath & "\" & QB & "\" & key & "\pgp.png"
+                    Dim qrPath As String = Application.StartupPath & "\" & folder & "\" & key & "\pgp.png"
                     System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(qrPath))
                     ' GDI+ writes the file by the path as given, so it gets the system's separators.
                     myQrCode.Save(qrPath.Replace("\", Path.DirectorySeparatorChar), System.Drawing.Imaging.ImageFormat.Png)
@@ -90,7 +89,7 @@ Public Class Frm_NewAuth
                 Exit While
             End If
         End While
-        TextBox_Code.Text = OOcode
+        TextBox_Code.Text = codes
     End Sub
 
     Private Sub Frm_NewAuth_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

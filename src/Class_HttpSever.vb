@@ -212,9 +212,9 @@ Public Class Class_HttpSever
         Return Convert.ToString(value).Replace("'", "''")
     End Function
 
-    Private Function CreateScriptKey(ScriptName As String, isHZ As Boolean, Times As Integer) As JObject
+    Private Function CreateScriptKey(ScriptName As String, isFreeTrial As Boolean, Times As Integer) As JObject
         Try
-            If AppRuntime.ExecuteCommand(String.Format(StringTable.TwTuBNbqdM(2296), SqlValue(ScriptName), System.Guid.NewGuid().ToString.ToUpper(), IIf(isHZ, StringTable.TwTuBNbqdM(2486), StringTable.TwTuBNbqdM(2498)), Times)) = True Then
+            If AppRuntime.ExecuteCommand(String.Format(StringTable.TwTuBNbqdM(2296), SqlValue(ScriptName), System.Guid.NewGuid().ToString.ToUpper(), IIf(isFreeTrial, StringTable.TwTuBNbqdM(2486), StringTable.TwTuBNbqdM(2498)), Times)) = True Then
                 Return New JObject(New JProperty(StringTable.TwTuBNbqdM(546), 0), New JProperty(StringTable.TwTuBNbqdM(560), "isOK"))
             Else
                 Return New JObject(New JProperty(StringTable.TwTuBNbqdM(546), 400), New JProperty(StringTable.TwTuBNbqdM(560), StringTable.TwTuBNbqdM(2524)))
@@ -224,7 +224,7 @@ Public Class Class_HttpSever
         End Try
     End Function
 
-    Private Function UpdateScriptKey(ScriptGuid As String, ScriptName As String, isHZ As Boolean, Times As Integer) As JObject
+    Private Function UpdateScriptKey(ScriptGuid As String, ScriptName As String, isFreeTrial As Boolean, Times As Integer) As JObject
         Try
             Using da As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(String.Format(StringTable.TwTuBNbqdM(2536), SqlValue(ScriptGuid)), AppRuntime.Database)
                 Using ds As DataSet = New DataSet
@@ -236,7 +236,7 @@ Public Class Class_HttpSever
                     End Using
                 End Using
             End Using
-            If AppRuntime.ExecuteCommand(String.Format(StringTable.TwTuBNbqdM(2650), SqlValue(ScriptName), IIf(isHZ, StringTable.TwTuBNbqdM(2486), StringTable.TwTuBNbqdM(2498)), Times, SqlValue(ScriptGuid))) = True Then
+            If AppRuntime.ExecuteCommand(String.Format(StringTable.TwTuBNbqdM(2650), SqlValue(ScriptName), IIf(isFreeTrial, StringTable.TwTuBNbqdM(2486), StringTable.TwTuBNbqdM(2498)), Times, SqlValue(ScriptGuid))) = True Then
                 Return New JObject(New JProperty(StringTable.TwTuBNbqdM(546), 0), New JProperty(StringTable.TwTuBNbqdM(560), StringTable.TwTuBNbqdM(2848)))
             Else
                 Return New JObject(New JProperty(StringTable.TwTuBNbqdM(546), 400), New JProperty(StringTable.TwTuBNbqdM(560), StringTable.TwTuBNbqdM(2860)))
